@@ -574,7 +574,7 @@ FILE_SKIP:
         For intReg As Integer = 1 To intNumReg
             Select Case CInt(m_objMySections.Section5(intReg).IDEP)
             Case 4, 6
-                blnDPEF_EXT = True
+                blnDPST_RSH = True
                 Exit For
             End Select
         Next
