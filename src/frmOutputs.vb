@@ -45,6 +45,10 @@ Public NotInheritable Class frmOutputs
     Private Sub cboType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboType.SelectedIndexChanged
         FillOptions(cboGroup, MyOutputs.OptionConstants.Group, 0)
         FillOptions(cboSpecial, MyOutputs.OptionConstants.Special, 0)
+        ' An emptied list raises no change of its own, so the lists that depend on it are refilled
+        ' here.
+        FillOptions(cboVoltage, MyOutputs.OptionConstants.Voltage, cboGroup.SelectedIndex)
+        FillOptions(cboRegion, MyOutputs.OptionConstants.Region, cboSpecial.SelectedIndex)
         FillFiles()
     End Sub
     Private Sub cboGroup_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboGroup.SelectedIndexChanged
@@ -59,8 +63,9 @@ Public NotInheritable Class frmOutputs
         FillFiles()
     End Sub
     Private Sub frmOutputs_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Build is still running inside the Build click: stop it first, then the dialog may close.
-        If m_objMyOutputs.Building Then
+        ' A build of this dialog is still running inside its click: stop it first, then the dialog
+        ' may close.
+        If btnStop.Enabled Then
             m_objMyOutputs.Cancel()
             e.Cancel = True
         End If

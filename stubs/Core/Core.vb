@@ -63,7 +63,10 @@ Module Core
                         Next
                     Next
                 Next
-                WriteFile(If(blnFor, "JD.DBF", "JD.DBR"), Sweep(0, If(blnFor, Math.Max(VOLT2, 0), Math.Min(VOLT1, 0)), NSWEEP))
+                ' Of the paired runs (DPST 1 and 2), the second one gives the current-voltage points.
+                If Arg(args, 2) <> "1" Then
+                    WriteFile(If(blnFor, "JD.DBF", "JD.DBR"), Sweep(0, If(blnFor, Math.Max(VOLT2, 0), Math.Min(VOLT1, 0)), NSWEEP))
+                End If
             Case "PRNET"
                 Progress("current-voltage curve " & Arg(args, 1) & ", DPST " & Arg(args, 2) & ", DPEF " & Arg(args, 3))
                 WriteFile("JD.DBT", Sweep(Math.Min(VOLT1, 0), Math.Max(VOLT2, 0), 2 * NSWEEP))
