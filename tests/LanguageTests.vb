@@ -5,7 +5,7 @@ Public Class LanguageTests
     Language.Initialize()
     Assert.Equal("D-AMPS", Language.ReadInfo("Application"))
 
-    Dim strFile As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "D-AMPS.lng")
+    Dim strFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Language).Assembly.Location), "D-AMPS.lng")
     Dim strShipped As String = IO.File.ReadAllText(strFile)
     Try
       IO.File.WriteAllText(strFile, strShipped.Replace("Application=D-AMPS", "Application=OTHER"))
