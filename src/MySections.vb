@@ -868,7 +868,7 @@ Public Class MySections
                 sr.Read("", Language.ReadProperties("S6C5"), "")
 
                 With .EDOS
-                    sr.Read("NC, NV, GR(NC), GR(NV)", .NC, .NV, .GR_NV, .GR_NC)
+                    sr.Read("NC, NV, GR(NC), GR(NV)", .NC, .NV, .GR_NC, .GR_NV)
                 End With
 
                 With .GAP
@@ -1418,8 +1418,8 @@ Public Class MySections
                     sw.NextLine()
                     sw.Write(.NC)
                     sw.Write(.NV)
-                    sw.Write(.GR_NV)
                     sw.Write(.GR_NC)
+                    sw.Write(.GR_NV)
                 End With
 
                 With .GAP

@@ -55,12 +55,14 @@ Public Class SectionsTests
       .DG.DGAUSSIANS(0).GR_GSIG_PD = 2.5
       .NTRAP = 2
       .SCA_MINANG = 12.5
+      .EDOS.GR_NC = 7
     End With
     objSource.Section7.Items(2).IFLUX = 2
     objSource.Section7.Items(2).FLUX_2 = 3.0E+16
     objSource.Section8.W_IFOL = 0.7
     objSource.Section9.Items(1).K_EBOL = 0.04
     Dim strText As String = objSource.Read()
+    Assert.Contains("   0,0,7,0 !NC, NV, GR(NC), GR(NV)", strText)
 
     Dim objSections As New MySections
     objSections.Write(strText)
