@@ -1771,7 +1771,9 @@ Public Class MySections
         Public Sub Read(ByVal comment As String, ByVal ParamArray values() As Object)
             If values.Length = 0 Then
                 If Me.m_blnWithComments Then
-                    Me.Read(comment)
+                    ' Passed as an array: a lone String argument would resolve to this overload
+                    ' again and recurse without end.
+                    Me.Read(New String() {comment})
                 End If
             Else
                 Dim astrItems(0 To values.Length - 1) As String
