@@ -5,11 +5,26 @@
 ''' </summary>
 Public Class frmMain
     Private WithEvents m_objMyCase As New MyCase
+    ''' <summary>
+    ''' Set while this form writes to the sections, so SectionChanged can tell its own writes from
+    ''' the region and wavelength changes that the dialogs make.
+    ''' </summary>
+    Private m_blnWriting As Boolean
+    ''' <summary>
+    ''' Set when the regions or wavelengths changed outside a write; the change is written once no
+    ''' dialog is open any more.
+    ''' </summary>
+    Private m_blnChanged As Boolean
 
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Translate()
         lstSections.Items.AddRange(MySections.ItemList.ToArray)
         ShowCase()
+        AddHandler Application.Idle, AddressOf Application_Idle
+    End Sub
+
+    Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler Application.Idle, AddressOf Application_Idle
     End Sub
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
@@ -24,11 +39,14 @@ Public Class frmMain
             ' A new case, so nothing of the previous one (saved flag, outputs) carries over.
             m_objMyCase = New MyCase
             ShowCase()
+            m_blnWriting = True
             Try
                 m_objMyCase.Open(dlg.FileName)
             Catch ex As MyCase.CaseException
                 ' The text view already shows the faulty line and those after it in red.
                 MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Finally
+                m_blnWriting = False
             End Try
         End Using
     End Sub
@@ -58,27 +76,26 @@ Public Class frmMain
         Close()
     End Sub
 
+    Private Sub pgdSection_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles pgdSection.PropertyValueChanged
+        WriteText()
+    End Sub
+
     ''' <summary>
-    ''' A grid edit, or a regions or wavelengths dialog closed, is written back as the rebuilt text:
-    ''' Write sees new text only when something changed, and then marks the case unsaved and
-    ''' raises SectionChanged. A dialog closed with Cancel has undone its changes, so the text is
-    ''' the same and nothing is marked.
+    ''' The regions and wavelengths editors return the same object, for which the case grid raises
+    ''' no PropertyValueChanged; their changes are written here once the dialog has closed.
     ''' </summary>
-    Private Sub pgdSection_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles pgdSection.PropertyValueChanged, pgdCase.PropertyValueChanged
-        Try
-            m_objMyCase.Sections.Write(m_objMyCase.Sections.Read())
-        Catch ex As MySections.SectionException
-            MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        End Try
+    Private Sub Application_Idle(ByVal sender As Object, ByVal e As EventArgs)
+        If Not m_blnChanged Then Return
+        For Each frm As Form In Application.OpenForms
+            If frm.Modal Then Return
+        Next
+        m_blnChanged = False
+        WriteText()
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnApply.Click
-        Try
-            ' The text box ends lines with a bare LF; the sections split on Environment.NewLine.
-            m_objMyCase.Sections.Write(rtbText.Text.Replace(Environment.NewLine, vbLf).Replace(vbLf, Environment.NewLine))
-        Catch ex As MySections.SectionException
-            MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-        End Try
+        ' The text box ends lines with a bare LF; the sections split on Environment.NewLine.
+        WriteText(rtbText.Text.Replace(Environment.NewLine, vbLf).Replace(vbLf, Environment.NewLine))
     End Sub
 
     Private Sub lstSections_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstSections.SelectedIndexChanged, lstRegions.SelectedIndexChanged
@@ -95,6 +112,7 @@ Public Class frmMain
     End Sub
 
     Private Sub m_objMyCase_SectionChanged() Handles m_objMyCase.SectionChanged
+        If Not m_blnWriting Then m_blnChanged = True
         ShowRegions()
         ShowText()
         ShowTitle()
@@ -177,7 +195,8 @@ Public Class frmMain
 
     Private Sub ShowText()
         Try
-            rtbText.Rtf = m_objMyCase.Sections.ReadRtf()
+            ' The font table comes empty; Mono's RTF reader needs the font that \f0 names.
+            rtbText.Rtf = m_objMyCase.Sections.ReadRtf().Replace("{\fonttbl}", "{\fonttbl{\f0\fmodern Courier New;}}")
         Catch ex As MySections.SectionException
             rtbText.Text = ex.Message
         End Try
@@ -185,6 +204,25 @@ Public Class frmMain
 
     Private Sub ShowTitle()
         Text = My.Application.Info.ProductName & " - " & FileName() & CStr(IIf(m_objMyCase.Saved, "", " *"))
+    End Sub
+
+    ''' <summary>
+    ''' Write marks the case unsaved and raises SectionChanged only for text unlike the last, so a
+    ''' grid edit or a dialog's OK counts as a change and a dialog's Cancel, which restored the
+    ''' values, does not.
+    ''' </summary>
+    Private Sub WriteText(Optional ByVal text As String = Nothing)
+        m_blnWriting = True
+        Try
+            ' With no text given, the text rebuilt from the current values is written.
+            If text Is Nothing Then text = m_objMyCase.Sections.Read()
+            m_objMyCase.Sections.Write(text)
+        Catch ex As MySections.SectionException
+            ' The text view already shows the faulty line and those after it in red.
+            MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            m_blnWriting = False
+        End Try
     End Sub
 
     Private Sub Translate()
