@@ -868,7 +868,7 @@ Public Class MySections
                 sr.Read("", Language.ReadProperties("S6C5"), "")
 
                 With .EDOS
-                    sr.Read("NC, NV, GR(NC), GR(NV)", .NC, .NV, .GR_NV, .GR_NC)
+                    sr.Read("NC, NV, GR(NC), GR(NV)", .NC, .NV, .GR_NC, .GR_NV)
                 End With
 
                 With .GAP
@@ -1418,8 +1418,8 @@ Public Class MySections
                     sw.NextLine()
                     sw.Write(.NC)
                     sw.Write(.NV)
-                    sw.Write(.GR_NV)
                     sw.Write(.GR_NC)
+                    sw.Write(.GR_NV)
                 End With
 
                 With .GAP
@@ -1771,8 +1771,6 @@ Public Class MySections
         Public Sub Read(ByVal comment As String, ByVal ParamArray values() As Object)
             If values.Length = 0 Then
                 If Me.m_blnWithComments Then
-                    ' Passed as an array: a lone String argument would resolve to this overload
-                    ' again and recurse without end.
                     Me.Read(New String() {comment})
                 End If
             Else
