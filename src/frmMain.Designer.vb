@@ -249,6 +249,7 @@ Partial Class frmMain
         'pgdSection
         '
         Me.pgdSection.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pgdSection.PropertySort = System.Windows.Forms.PropertySort.Categorized
         Me.pgdSection.Location = New System.Drawing.Point(0, 0)
         Me.pgdSection.Name = "pgdSection"
         Me.pgdSection.Size = New System.Drawing.Size(330, 267)

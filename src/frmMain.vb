@@ -103,11 +103,16 @@ Public Class frmMain
     End Sub
 
     Private Sub m_objMyCase_Building(ByVal msg As String) Handles m_objMyCase.Building
+        ' The end of each program's output comes as an empty message, which would blank the strip.
+        If String.IsNullOrEmpty(msg) Then Return
         lblStatus.Text = msg
         stsMain.Refresh()
     End Sub
 
     Private Sub m_objMyCase_FileChanged() Handles m_objMyCase.FileChanged
+        ' Open and Save leave MySections.Modified as the last Write set it. Writing the same text
+        ' again clears it, so that a dialog closed with Cancel later does not mark the case unsaved.
+        m_objMyCase.Sections.Write(m_objMyCase.Sections.Read())
         ShowTitle()
     End Sub
 
