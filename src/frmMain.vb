@@ -11,10 +11,14 @@ Public Class frmMain
     ''' </summary>
     Private m_blnWriting As Boolean
     ''' <summary>
-    ''' Set when the regions or wavelengths changed outside a write; the change is written once no
-    ''' dialog is open any more.
+    ''' Set when the regions or wavelengths changed outside a write, or a row of the section grid
+    ''' changed; the change is written once no dialog is open any more.
     ''' </summary>
     Private m_blnChanged As Boolean
+    ''' <summary>
+    ''' Set when the core programs ran since the last Open or Save, so their results are not on disk.
+    ''' </summary>
+    Private m_blnBuilt As Boolean
 
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Translate()
@@ -91,6 +95,8 @@ Public Class frmMain
         Next
         m_blnChanged = False
         WriteText()
+        ' Unchanged text raises no SectionChanged, yet a Cancel put new region objects in place.
+        ShowRegions()
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnApply.Click
@@ -103,6 +109,7 @@ Public Class frmMain
     End Sub
 
     Private Sub m_objMyCase_Building(ByVal msg As String) Handles m_objMyCase.Building
+        m_blnBuilt = True
         ' The end of each program's output comes as an empty message, which would blank the strip.
         If String.IsNullOrEmpty(msg) Then Return
         lblStatus.Text = msg
@@ -113,11 +120,17 @@ Public Class frmMain
         ' Open and Save leave MySections.Modified as the last Write set it. Writing the same text
         ' again clears it, so that a dialog closed with Cancel later does not mark the case unsaved.
         m_objMyCase.Sections.Write(m_objMyCase.Sections.Read())
+        m_blnBuilt = False
         ShowTitle()
     End Sub
 
     Private Sub m_objMyCase_SectionChanged() Handles m_objMyCase.SectionChanged
-        If Not m_blnWriting Then m_blnChanged = True
+        ' A dialog's change is shown once the dialog has closed: rebuilding the text runs the
+        ' message loop, and with it the dialog's next click, in the middle of this change.
+        If Not m_blnWriting Then
+            m_blnChanged = True
+            Return
+        End If
         ShowRegions()
         ShowText()
         ShowTitle()
@@ -141,8 +154,17 @@ Public Class frmMain
         Return My.Computer.FileSystem.GetName(m_objMyCase.File)
     End Function
 
+    ''' <summary>
+    ''' True when file is the case's own and the case and its results stand there as they are. A
+    ''' case reopened with its results reads them from its own folder, which saving would empty.
+    ''' </summary>
+    Private Function OnDisk(ByVal file As String) As Boolean
+        Return m_objMyCase.Saved AndAlso Not m_blnBuilt AndAlso file = m_objMyCase.File
+    End Function
+
     Private Function Save() As Boolean
         If m_objMyCase.File Is Nothing Then Return SaveAs()
+        If OnDisk(m_objMyCase.File) Then Return True
         Try
             m_objMyCase.Save()
         Catch ex As MyCase.CaseException
@@ -158,6 +180,7 @@ Public Class frmMain
             ' MyCase names the outputs folder after the file name up to its first dot.
             dlg.DefaultExt = "dat"
             If dlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Return False
+            If OnDisk(dlg.FileName) Then Return True
             Try
                 m_objMyCase.Save(dlg.FileName)
             Catch ex As MyCase.CaseException
@@ -195,7 +218,31 @@ Public Class frmMain
         Dim intSection As Integer = lstSections.SelectedIndex + 1
         lstRegions.Enabled = m_objMyCase.Sections.HasRegions(intSection)
         pgdSection.SelectedObject = m_objMyCase.Sections.Item(intSection, lstRegions.SelectedIndex + 1)
+        WatchValues(pgdSection.SelectedObject)
         pgdSection.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Mono's PropertyGrid raises no PropertyValueChanged for a choice row: its setter stores the
+    ''' label's number, which the grid reads back as no change. So each property of the shown
+    ''' section, its groups and their rows reports its own change, which Application_Idle writes.
+    ''' </summary>
+    Private Sub WatchValues(ByVal value As Object)
+        If TypeOf value Is BaseDescriptor Then
+            For Each pd As ComponentModel.PropertyDescriptor In ComponentModel.TypeDescriptor.GetProperties(value)
+                pd.RemoveValueChanged(value, AddressOf Section_ValueChanged)
+                pd.AddValueChanged(value, AddressOf Section_ValueChanged)
+                WatchValues(pd.GetValue(value))
+            Next
+        ElseIf TypeOf value Is Array Then
+            For Each item As Object In DirectCast(value, Array)
+                WatchValues(item)
+            Next
+        End If
+    End Sub
+
+    Private Sub Section_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        m_blnChanged = True
     End Sub
 
     Private Sub ShowText()
