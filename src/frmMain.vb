@@ -81,6 +81,8 @@ Public Class frmMain
     End Sub
 
     Private Sub pgdSection_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles pgdSection.PropertyValueChanged
+        ' The row's own change is written here, so Application_Idle need not write it again.
+        m_blnChanged = False
         WriteText()
     End Sub
 
