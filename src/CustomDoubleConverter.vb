@@ -6,7 +6,7 @@ Public Class CustomDoubleConverter
     If sourceType Is GetType(String) Then
       Return True
     End If
-    Return MyBase.CanConvertTo(context, sourceType)
+    Return MyBase.CanConvertFrom(context, sourceType)
   End Function
 
   Public Overrides Function ConvertFrom(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object) As Object

@@ -77,7 +77,9 @@ Public Class MyCase
     End Sub
     Public Sub Save(ByVal file As String)
         Dim strDir As String = OutputDir(file)
-        ' File reads Nothing while saving and gets its value back in Finally.
+        ' File reads Nothing while saving and gets its value back in Finally: the new path once the
+        ' case is written, else the path it had before.
+        Dim strSavedFile As String = m_strFile
         m_strFile = Nothing
         Try
             Dim objFileSystemProxy As MyServices.FileSystemProxy = My.Computer.FileSystem
@@ -98,11 +100,14 @@ Public Class MyCase
                 End If
             End If
             objFileSystemProxy.WriteAllText(file, m_objMySections.Read(True), False)
+            m_blnSaved = True
+            strSavedFile = file
         Catch objEx As Exception
+            ' The file and its outputs folder may be left half written, so the case is unsaved.
+            m_blnSaved = False
             Throw New CaseException(objEx.Message)
         Finally
-            m_blnSaved = True
-            m_strFile = file
+            m_strFile = strSavedFile
             RaiseEvent FileChanged()
         End Try
     End Sub
@@ -127,8 +132,8 @@ Public Class MyCase
         Dim objFileSystemProxy As MyServices.FileSystemProxy = My.Computer.FileSystem
         Dim strName As String = objFileSystemProxy.GetName(file)
         ' The folder name is the file name up to its first dot, beside the file. For example,
-        ' C:\cases\run.v2.txt gives C:\cases\run. A name with no dot makes Substring throw.
-        Dim strBase As String = strName.Substring(0, strName.IndexOf("."))
+        ' C:\cases\run.v2.txt gives C:\cases\run. A name with no dot gives the whole name.
+        Dim strBase As String = strName.Split("."c)(0)
         Dim strPath As String = objFileSystemProxy.GetParentPath(file)
         Return objFileSystemProxy.CombinePath(strPath, strBase)
     End Function

@@ -129,6 +129,8 @@ Public Class MyOutputs
     Public Sub Build(ByVal fromDirPath As String)
 
         m_blnBuilding = True
+        ' A cancel of an earlier run does not apply to the files loaded here.
+        m_blnCanceled = False
         m_strOutputDirPath = fromDirPath
         ReadOutputDir()
         m_blnUpdated = FileList().Count > 0
@@ -193,6 +195,7 @@ Public Class MyOutputs
             arrDataPoints.Add(colPoint.ToArray)
 COL_FAIL:
         End While
+        parser.Close()
         ' Example: a BG file whose first line has 4 columns gives 3 series, all sharing column 0
         ' as X.
         For col = 1 To intColNum - 1
@@ -515,8 +518,10 @@ FILE_SKIP:
 
         With My.Computer.FileSystem
             ' The first run takes the first free index from 00 to 99 and creates that folder. If
-            ' all 100 exist, the index goes back to -1 and an exception is thrown.
+            ' all 100 exist, the index goes back to -1 and an exception is thrown. A folder given
+            ' before that is taken only if it does not exist yet, so loaded results stay as they are.
             If m_intOutputDirIndex = -1 Then
+                If m_strOutputDirPath IsNot Nothing AndAlso .DirectoryExists(m_strOutputDirPath) Then m_strOutputDirPath = Nothing
                 For intIndex As Integer = 0 To 99
                     ' DoEvents runs throughout this work so the UI stays responsive and a Cancel
                     ' request can set the flag between steps.
@@ -866,16 +871,20 @@ FILE_SKIP:
             m_objOutputFileList.Clear()
         ElseIf Not m_strPublishDirPath Is Nothing Then
             With My.Computer.FileSystem
+                Dim colKeptFiles As New List(Of String)
+                If .DirectoryExists(m_strPublishDirPath) Then colKeptFiles.AddRange(.GetFiles(m_strPublishDirPath))
                 Try
                     ' AllDialogs shows the Windows copy dialogs. A failure or a cancel there marks
-                    ' the run as canceled.
+                    ' the run as canceled, and the files that the copy brought are removed.
                     .CopyDirectory(OutputDirPath, m_strPublishDirPath, FileIO.UIOption.AllDialogs)
                 Catch ex As Exception
                     Dim publishedFile As String
                     m_blnCanceled = True
-                    For Each publishedFile In .GetFiles(m_strPublishDirPath)
-                        .DeleteFile(publishedFile)
-                    Next
+                    If .DirectoryExists(m_strPublishDirPath) Then
+                        For Each publishedFile In .GetFiles(m_strPublishDirPath)
+                            If Not colKeptFiles.Contains(publishedFile) Then .DeleteFile(publishedFile)
+                        Next
+                    End If
                 End Try
             End With
         End If

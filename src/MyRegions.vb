@@ -145,11 +145,13 @@ Public Class MyRegions
 
     ''' <summary>
     ''' Restores the snapshot from SetUndo and then discards it, so only one step can be undone.
+    ''' Without a snapshot the regions stay as they are.
     ''' </summary>
     Public Sub Undo()
 
         Dim objRegion As Region
 
+        If m_UndoRegionList.Count = 0 Then Return
         m_RegionList.Clear()
 
         For Each objRegion In m_UndoRegionList

@@ -137,8 +137,8 @@ Public Class MySections
 
     ''' <summary>
     ''' Renders the text as HTML. "C" comment lines and the "!" label part of data lines are green,
-    ''' and every line from the error line to the end is red. Line numbers count only non-empty
-    ''' lines, because RemoveEmptyEntries drops blank ones.
+    ''' and every line from the error line to the end is red. Blank lines are not shown, but they
+    ''' count in the line numbers, as they do in ErrorLineNumber.
     ''' </summary>
     Public Function ReadHtml(ByVal title As String) As String
 
@@ -149,7 +149,8 @@ Public Class MySections
         sbText.Append("<body>")
         sbText.Append("<font face='Courier New' color='black'>")
 
-        For Each strLine As String In Me.Read.Split(New String() {System.Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+        For Each strLine As String In Me.Read.Split(New String() {System.Environment.NewLine}, StringSplitOptions.None)
+            If strLine.Length = 0 Then lngLineNumber += 1 : Continue For
 
             ' Everything from the faulty line on is red, since parsing stopped there and nothing
             ' after it was read.
@@ -197,7 +198,8 @@ Public Class MySections
         sbText.Append("{\colortbl;\red0\green128\blue0;\red255\green0\blue0;}")
         sbText.Append("\viewkind4\uc1\pard\f0\fs20")
 
-        For Each strLine As String In Me.Read.Split(New String() {System.Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
+        For Each strLine As String In Me.Read.Split(New String() {System.Environment.NewLine}, StringSplitOptions.None)
+            If strLine.Length = 0 Then lngLineNumber += 1 : Continue For
 
             If (Me.ErrorLineNumber <> 0) AndAlso (lngLineNumber >= Me.ErrorLineNumber) Then
 

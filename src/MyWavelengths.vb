@@ -100,6 +100,8 @@ Public Class MyWavelengths
     End Sub
 
     Public Sub Undo()
+        ' Without a snapshot the list stays as it is, so it is never left empty.
+        If m_UndoWavelengthList.Count = 0 Then Return
         m_WavelengthList.Clear()
         For Each value As Decimal In m_UndoWavelengthList
             m_WavelengthList.Add(value)

@@ -44,4 +44,47 @@ Public Class CaseTests
     Assert.Equal(strFile, objCase.File)
   End Sub
 
+  <Fact>
+  Public Sub FailedSaveLeavesTheCaseUnsavedOnItsOwnFile()
+    Dim strFile As String = IO.Path.Combine(m_strDir, "run.dat")
+    Dim strBlocked As String = IO.Path.Combine(m_strDir, "blocked.dat")
+    IO.Directory.CreateDirectory(strBlocked)
+    Dim objCase As New MyCase
+    objCase.Save(strFile)
+    objCase.Sections.Section1.STV1 = 0.25
+    objCase.Sections.Write(objCase.Sections.Read())
+
+    Assert.Throws(Of MyCase.CaseException)(Sub() objCase.Save(strBlocked))
+    Assert.False(objCase.Saved)
+    Assert.Equal(strFile, objCase.File)
+  End Sub
+
+  <Fact>
+  Public Sub CaseOpenedWithAnEmptyResultsFolderBuildsAndSavesItsResults()
+    Dim strFile As String = IO.Path.Combine(m_strDir, "c1.dat")
+    Dim objCase As New MyCase
+    With objCase.Sections
+      .Section1.VOLT2 = 0.3
+      .Section6(1).W_LAYER = 0.5 : .Section6(2).W_LAYER = 0.5 : .Section6(3).W_LAYER = 0.5
+      .Write(.Read())
+    End With
+    objCase.Save(strFile)
+    IO.Directory.CreateDirectory(IO.Path.Combine(m_strDir, "c1"))
+    objCase = New MyCase
+    objCase.Open(strFile)
+    ' The run takes a numbered folder under Temp at the root of the temp folder's drive.
+    Dim strRuns As String = IO.Path.Combine(IO.Path.GetPathRoot(IO.Path.GetTempPath()), "Temp")
+    IO.Directory.CreateDirectory(strRuns)
+    Dim astrRuns As String() = IO.Directory.GetDirectories(strRuns)
+
+    objCase.Outputs.Build()
+    Assert.Equal(0, objCase.Outputs.ErrorCode())
+    Assert.True(objCase.Outputs.Updated)
+    objCase.Save()
+    Assert.NotEmpty(IO.Directory.GetFiles(IO.Path.Combine(m_strDir, "c1")))
+    For Each strRun As String In IO.Directory.GetDirectories(strRuns).Except(astrRuns)
+      IO.Directory.Delete(strRun, True)
+    Next
+  End Sub
+
 End Class

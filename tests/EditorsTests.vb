@@ -70,4 +70,18 @@ Public Class EditorsTests
     Assert.Contains(0.571D, Enumerable.Range(1, objCase.Wavelengths.Count).Select(Function(i) objCase.Wavelengths(i)))
   End Sub
 
+  <Fact>
+  Public Sub UndoWithoutASnapshotKeepsTheRegionsAndWavelengths()
+    Dim objCase As New MyCase
+    Dim intRegions As Integer = objCase.Regions.Count
+    Dim intWavelengths As Integer = objCase.Wavelengths.Count
+    objCase.Regions.SetUndo()
+    objCase.Regions.Undo()
+    objCase.Regions.Undo()
+    objCase.Wavelengths.Undo()
+
+    Assert.Equal(intRegions, objCase.Regions.Count)
+    Assert.Equal(intWavelengths, objCase.Wavelengths.Count)
+  End Sub
+
 End Class

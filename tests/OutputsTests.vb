@@ -90,4 +90,35 @@ Public Class OutputsTests
     Assert.Equal({0.000000000001, 0.0000025}, colCurve(0).Ydata)
   End Sub
 
+  <Fact>
+  Public Sub ResultsLoadedAfterAStoppedRunAreListed()
+    Dim objOutputs As New MyOutputs(New MySections)
+    AddHandler objOutputs.Status, Sub(msg As String) objOutputs.Cancel()
+    objOutputs.ResetData(m_strDir)
+    objOutputs.Build()
+    Assert.False(objOutputs.Updated)
+    File.WriteAllText(Path.Combine(m_strDir, "JD.F"), "0 1E-12" & vbLf)
+
+    objOutputs.Build(m_strDir)
+    Assert.True(objOutputs.Updated)
+    Assert.Equal({"JD.F"}, Names(objOutputs.FileList()))
+  End Sub
+
+  <Fact>
+  Public Sub AFailedPublishKeepsTheFilesThatWereThereBefore()
+    Dim strTarget As String = Path.Combine(m_strDir, "target")
+    Dim strSource As String = Path.Combine(m_strDir, "source")
+    Directory.CreateDirectory(Path.Combine(strTarget, "JD.F"))
+    Directory.CreateDirectory(strSource)
+    File.WriteAllText(Path.Combine(strTarget, "notes.txt"), "kept")
+    File.WriteAllText(Path.Combine(strSource, "JD.F"), "0 2" & vbLf)
+    File.WriteAllText(Path.Combine(strSource, "BG.000"), "0 1 2" & vbLf)
+    Dim objOutputs As New MyOutputs(New MySections)
+    objOutputs.Build(strSource)
+
+    objOutputs.Publish(strTarget)
+    Assert.False(objOutputs.Updated)
+    Assert.Equal({Path.Combine(strTarget, "notes.txt")}, Directory.GetFiles(strTarget))
+  End Sub
+
 End Class
