@@ -561,14 +561,13 @@ FILE_SKIP:
 
         Dim blnDPEF_EXT As Boolean
         Dim blnDPST_RSH As Boolean
-        Dim byte1 As Byte
+        Dim bytDPEF As Byte
         Dim blnFORW_VOLT As Boolean
         Dim blnREVE_VOLT As Boolean
 
         ' If any region has a nonzero IDEP, PREQ runs twice (modes 1 and 2) and the later programs
         ' get 2. Otherwise PREQ runs once in mode 0 and they get 0.
         Dim intNumReg As Integer = m_objMySections.Regions.Count
-        Dim objSec1 As Section1 = m_objMySections.Section1
         For intReg As Integer = 1 To intNumReg
             If CInt(m_objMySections.Section5(intReg).IDEP) <> 0 Then
                 blnDPEF_EXT = True
@@ -586,7 +585,7 @@ FILE_SKIP:
 
         ' A forward pass runs only if VOLT2 is above 0, and a reverse pass only if VOLT1 is below
         ' 0. Both may run, or neither.
-        With objSec1
+        With m_objMySections.Section1
             blnFORW_VOLT = .VOLT2 > 0
             blnREVE_VOLT = .VOLT1 < 0      ' Increasing negative value
         End With
@@ -596,34 +595,34 @@ FILE_SKIP:
         If blnDPEF_EXT Then
             ExecutePREQ(1)
             ExecutePREQ(2)
-            byte1 = 2
+            bytDPEF = 2
         Else
             ExecutePREQ(0)
-            byte1 = 0
+            bytDPEF = 0
         End If
         If blnDPST_RSH Then
             ' Forward always runs before reverse. Each PRNES runs before the PRNET of the same
             ' direction.
             If blnFORW_VOLT Then
-                ExecutePRNES(True, 1, byte1)
-                ExecutePRNES(True, 2, byte1)
-                ExecutePRNET(True, 1, byte1)
-                ExecutePRNET(True, 2, byte1)
+                ExecutePRNES(True, 1, bytDPEF)
+                ExecutePRNES(True, 2, bytDPEF)
+                ExecutePRNET(True, 1, bytDPEF)
+                ExecutePRNET(True, 2, bytDPEF)
             End If
             If blnREVE_VOLT Then
-                ExecutePRNES(False, 1, byte1)
-                ExecutePRNES(False, 2, byte1)
-                ExecutePRNET(False, 1, byte1)
-                ExecutePRNET(False, 2, byte1)
+                ExecutePRNES(False, 1, bytDPEF)
+                ExecutePRNES(False, 2, bytDPEF)
+                ExecutePRNET(False, 1, bytDPEF)
+                ExecutePRNET(False, 2, bytDPEF)
             End If
         Else
             If blnFORW_VOLT Then
-                ExecutePRNES(True, 0, byte1)
-                ExecutePRNET(True, 0, byte1)
+                ExecutePRNES(True, 0, bytDPEF)
+                ExecutePRNET(True, 0, bytDPEF)
             End If
             If blnREVE_VOLT Then
-                ExecutePRNES(False, 0, byte1)
-                ExecutePRNET(False, 0, byte1)
+                ExecutePRNES(False, 0, bytDPEF)
+                ExecutePRNET(False, 0, bytDPEF)
             End If
         End If
 
@@ -706,7 +705,7 @@ FILE_SKIP:
             If m_intErrorCode = 0 Then
                 Dim strPROC_PATH As String = My.Computer.FileSystem.CombinePath(WorkingDirPath, PRNES_FILE)
                 Dim objProc As Process = New Process
-                Dim strVOLTAGE_TYPE As String = CType(IIf(forwardVoltage, "FOR", "REV"), String)
+                Dim strVOLTAGE_TYPE As String = IIf(forwardVoltage, "FOR", "REV")
 
                 objProc.StartInfo.FileName = strPROC_PATH
                 objProc.StartInfo.WorkingDirectory = WorkingDirPath
@@ -771,7 +770,7 @@ FILE_SKIP:
             If m_intErrorCode = 0 Then
                 Dim strPROC_PATH As String = My.Computer.FileSystem.CombinePath(WorkingDirPath, PRNET_FILE)
                 Dim objProc As Process = New Process
-                Dim strVOLTAGE_TYPE As String = CType(IIf(forwardVoltage, "FOR", "REV"), String)
+                Dim strVOLTAGE_TYPE As String = IIf(forwardVoltage, "FOR", "REV")
 
                 objProc.StartInfo.FileName = strPROC_PATH
                 objProc.StartInfo.WorkingDirectory = WorkingDirPath

@@ -97,7 +97,7 @@ Public Class MySections
     ''' </summary>
     Public Function Read(Optional ByVal withComments As Boolean = True) As String
 
-        If CBool(IIf(Me.ErrorLineNumber = 0L, 1, 0)) Then
+        If Me.ErrorLineNumber = 0L Then
             Dim sr As New SectionReader(withComments)
 
             Try
@@ -142,7 +142,7 @@ Public Class MySections
     ''' </summary>
     Public Function ReadHtml(ByVal title As String) As String
 
-        Dim lngLineNumber As Integer = 1
+        Dim intLineNumber As Integer = 1
         Dim sbText As New StringBuilder
         sbText.Append("<html>")
         sbText.Append("<title>" & IIf(title Is Nothing, "", title).ToString & "</title>")
@@ -150,11 +150,11 @@ Public Class MySections
         sbText.Append("<font face='Courier New' color='black'>")
 
         For Each strLine As String In Me.Read.Split(New String() {System.Environment.NewLine}, StringSplitOptions.None)
-            If strLine.Length = 0 Then lngLineNumber += 1 : Continue For
+            If strLine.Length = 0 Then intLineNumber += 1 : Continue For
 
             ' Everything from the faulty line on is red, since parsing stopped there and nothing
             ' after it was read.
-            If (Me.ErrorLineNumber <> 0) AndAlso (lngLineNumber >= Me.ErrorLineNumber) Then
+            If (Me.ErrorLineNumber <> 0) AndAlso (intLineNumber >= Me.ErrorLineNumber) Then
 
                 sbText.Append("<font color='red'>" & strLine & "</font>")
 
@@ -175,7 +175,7 @@ Public Class MySections
             End If
 
             sbText.Append("</br>")
-            lngLineNumber += 1
+            intLineNumber += 1
         Next
 
         sbText.Append("</font>")
@@ -192,16 +192,16 @@ Public Class MySections
     ''' </summary>
     Public Function ReadRtf() As String
 
-        Dim lngLineNumber As Integer = 1
+        Dim intLineNumber As Integer = 1
         Dim sbText As New StringBuilder
         sbText.Append("{\rtf1\ansi\ansicpg1252\deff0\deflang3082{\fonttbl}")
         sbText.Append("{\colortbl;\red0\green128\blue0;\red255\green0\blue0;}")
         sbText.Append("\viewkind4\uc1\pard\f0\fs20")
 
         For Each strLine As String In Me.Read.Split(New String() {System.Environment.NewLine}, StringSplitOptions.None)
-            If strLine.Length = 0 Then lngLineNumber += 1 : Continue For
+            If strLine.Length = 0 Then intLineNumber += 1 : Continue For
 
-            If (Me.ErrorLineNumber <> 0) AndAlso (lngLineNumber >= Me.ErrorLineNumber) Then
+            If (Me.ErrorLineNumber <> 0) AndAlso (intLineNumber >= Me.ErrorLineNumber) Then
 
                 sbText.Append("\cf2 " & strLine & "\cf0 ")
 
@@ -219,7 +219,7 @@ Public Class MySections
                 End If
             End If
             sbText.Append("\par ")
-            lngLineNumber += 1
+            intLineNumber += 1
         Next
         Return sbText.ToString
     End Function
@@ -235,7 +235,7 @@ Public Class MySections
     ''' </summary>
     Public Sub Write(ByVal text As String)
 
-        If (CBool(IIf((Me.m_strCurrentText = text), 1, 0))) Then
+        If Me.m_strCurrentText = text Then
             Me.m_blnModified = False
         Else
             Dim sr As New SectionWriter(text)
@@ -1154,9 +1154,9 @@ Public Class MySections
 
         sw.NextLine()
         ' The parsed region count resizes the regions before sections 6 and 10 iterate over them.
-        Dim intREG As Integer
-        sw.Write(intREG)
-        Me.m_objMyRegions.Resize(intREG)
+        Dim intNRGS As Integer
+        sw.Write(intNRGS)
+        Me.m_objMyRegions.Resize(intNRGS)
 
         Dim intRegionIndex As Integer
         For intRegionIndex = 1 To Me.m_objMyRegions.Count
@@ -1516,18 +1516,18 @@ Public Class MySections
 
         objSection8.Items.Clear()
 
-        Dim dblDoc As Double
+        Dim dblLambda As Double
         Dim intWavelengthIndex As Integer
         For intWavelengthIndex = 1 To Me.m_objMyWavelengths.Count
 
             Dim objSectionVFOL As New Section8.SectionVFOL
 
             sw.NextLine()
-            sw.Write(dblDoc)
+            sw.Write(dblLambda)
             ' Each line must start with the same wavelength as the list, compared with exact
             ' Double equality; otherwise the error points at this line. Example: with wavelengths
             ' 400 and 500, a line starting with 450 fails.
-            If CDbl(Me.m_objMyWavelengths(intWavelengthIndex)) <> dblDoc Then Throw New InvalidDataException
+            If CDbl(Me.m_objMyWavelengths(intWavelengthIndex)) <> dblLambda Then Throw New InvalidDataException
 
             With objSectionVFOL
                 .LAMBDA = CDbl(Me.m_objMyWavelengths(intWavelengthIndex))
@@ -1550,16 +1550,16 @@ Public Class MySections
 
         objSection9.Items.Clear()
 
-        Dim dblDoc As Double
+        Dim dblLambda As Double
         Dim intWavelengthIndex As Integer
         For intWavelengthIndex = 1 To Me.m_objMyWavelengths.Count
 
             Dim objSectionVbol As New Section9.SectionVBOL
 
             sw.NextLine()
-            sw.Write(dblDoc)
+            sw.Write(dblLambda)
             ' Same wavelength check as in section 8.
-            If CDbl(Me.m_objMyWavelengths(intWavelengthIndex)) <> dblDoc Then Throw New InvalidDataException
+            If CDbl(Me.m_objMyWavelengths(intWavelengthIndex)) <> dblLambda Then Throw New InvalidDataException
 
             With objSectionVbol
                 .LAMBDA = CDbl(Me.m_objMyWavelengths(intWavelengthIndex))
@@ -1586,15 +1586,15 @@ Public Class MySections
 
             objSection10.Items.Clear()
 
-            Dim dblDoc As Double
+            Dim dblLambda As Double
             For intWavelengthIndex = 1 To Me.m_objMyWavelengths.Count
 
                 Dim objSectionVop As New Section10.SectionVOP
 
                 sw.NextLine()
-                sw.Write(dblDoc)
+                sw.Write(dblLambda)
                 ' Same wavelength check as in section 8, repeated for every region.
-                If CDbl(Me.m_objMyWavelengths(intWavelengthIndex)) <> dblDoc Then Throw New InvalidDataException
+                If CDbl(Me.m_objMyWavelengths(intWavelengthIndex)) <> dblLambda Then Throw New InvalidDataException
 
                 With objSectionVop
                     .LAMBDA = CDbl(Me.m_objMyWavelengths(intWavelengthIndex))
@@ -1700,7 +1700,7 @@ Public Class MySections
         Public Sub Write(ByRef value As Object)
             Dim intValue As Integer
             Me.Write(intValue)
-            value = CInt(intValue)
+            value = intValue
         End Sub
 
         ''' <summary>
@@ -1744,7 +1744,7 @@ Public Class MySections
         ''' </summary>
         Public Sub Read(ByVal region As Integer)
             If Me.m_blnWithComments Then
-                Dim strRegionText As String = Language.ReadMessages("msgREGION").ToUpper & " " & (CInt(region)).ToString
+                Dim strRegionText As String = Language.ReadMessages("msgREGION").ToUpper & " " & region.ToString
                 Me.Read("", (strRegionText & " @@@@@@@@@@@@@@@@@@@@@@@@@@"), "")
             End If
         End Sub
@@ -1755,7 +1755,7 @@ Public Class MySections
         ''' value, even "", adds a fourth "C" line.
         ''' </summary>
         Public Sub Read(ByVal section As Integer, ByVal comment As String)
-            Dim strSection As String = Language.ReadMessages("msgSECTION").ToUpper & " " & (CInt(section)).ToString
+            Dim strSection As String = Language.ReadMessages("msgSECTION").ToUpper & " " & section.ToString
             Dim strSectionCode As String = StrDup(strSection.Length, "-")
             If comment Is Nothing Then
                 Me.Read(strSectionCode, strSection, strSectionCode)
@@ -1785,7 +1785,7 @@ Public Class MySections
                 For Each objValue In values
                     If objValue.GetType Is GetType(Double) Then
                         Dim myDoubleConverter As New CustomDoubleConverter
-                        strValue = myDoubleConverter.ConvertToString(objValue).ToString
+                        strValue = myDoubleConverter.ConvertToString(objValue)
                     Else
                         strValue = objValue.ToString
                     End If

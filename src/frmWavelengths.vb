@@ -35,12 +35,12 @@ Public NotInheritable Class frmWavelengths
 #Region " Private Methods and Functions "
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Dim sngValue As Decimal
+        Dim decValue As Decimal
 
         Try
             ' NumberStyles.Any with the current culture; unparsable text clears the box and
             ' refocuses it, and nothing is added.
-            sngValue = Decimal.Parse(txtNewValue.Text, NumberStyles.Any)
+            decValue = Decimal.Parse(txtNewValue.Text, NumberStyles.Any)
 
         Catch ex As Exception
             txtNewValue.Text = Nothing
@@ -50,7 +50,7 @@ Public NotInheritable Class frmWavelengths
         End Try
 
         Try
-            m_objMyWavelengths.Add(sngValue)
+            m_objMyWavelengths.Add(decValue)
         Catch ex As MyWavelengths.WavelengthException
             MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -76,11 +76,11 @@ Public NotInheritable Class frmWavelengths
     End Sub
 
     Private Sub btnFill_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFill.Click
-        Dim sngStartValue As Decimal
-        Dim sngStepValue As Decimal
+        Dim decStartValue As Decimal
+        Dim decStepValue As Decimal
 
         Try
-            sngStartValue = Decimal.Parse(txtStartValue.Text, NumberStyles.Any)
+            decStartValue = Decimal.Parse(txtStartValue.Text, NumberStyles.Any)
         Catch ex As Exception
             txtStartValue.Text = Nothing
             txtStartValue.Focus()
@@ -88,7 +88,7 @@ Public NotInheritable Class frmWavelengths
         End Try
 
         Try
-            sngStepValue = Decimal.Parse(txtStepValue.Text, NumberStyles.Any)
+            decStepValue = Decimal.Parse(txtStepValue.Text, NumberStyles.Any)
         Catch ex As Exception
             txtStepValue.Text = Nothing
             txtStepValue.Focus()
@@ -96,7 +96,7 @@ Public NotInheritable Class frmWavelengths
         End Try
 
         Try
-            m_objMyWavelengths.AddRange(sngStartValue, CInt(numWavelengths.Value), sngStepValue)
+            m_objMyWavelengths.AddRange(decStartValue, CInt(numWavelengths.Value), decStepValue)
         Catch ex As MyWavelengths.WavelengthException
             m_objMyWavelengths.Undo()
             MessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -115,18 +115,18 @@ Public NotInheritable Class frmWavelengths
     End Sub
 
     Private Sub FillList()
-        Dim sngWavelength As Double
+        Dim dblWavelength As Double
         Dim iCount As Integer
         Dim strWavelength As String
         With lvwWavelengths.Items
             .Clear()
             For iCount = 1 To m_objMyWavelengths.Count
-                sngWavelength = CDbl(m_objMyWavelengths(iCount))
+                dblWavelength = CDbl(m_objMyWavelengths(iCount))
                 ' Three decimals, e.g. 1.5 shows as "1.500".
-                strWavelength = sngWavelength.ToString("0.000")
+                strWavelength = dblWavelength.ToString("0.000")
                 ' Exact Double equality, so only values identical to ones present at open go
                 ' unmarked.
-                If Not (m_WavelengthList.Contains(sngWavelength)) Then
+                If Not (m_WavelengthList.Contains(dblWavelength)) Then
                     'pending
                     strWavelength = strWavelength & " *"
                 End If
